@@ -40,9 +40,9 @@ Public Class frmMain
         Dim equation As String = inpEquation.Text
         Debug.Print("Equation to be solved: " & equation)
         Dim lines() As String
-        ' Only CR is split on. The LF left at the start of each following line is removed by the
-        ' Trim in testString. A blank line has no = sign, so it throws and stops the solve.
-        lines = equation.Split(Chr(13))
+        ' CRLF, CR and LF each end a line. A blank line has no = sign, so it throws and stops the
+        ' solve.
+        lines = equation.Split(New String() {vbCrLf, vbCr, vbLf}, StringSplitOptions.None)
         Debug.Print("System:" & lines.Length & " lines.")
 
         Try
@@ -84,7 +84,7 @@ Public Class frmMain
         i_cols = 20
 
         Dim i_Line As Integer
-        Dim val As Long
+        Dim val As Decimal
         Dim var As Variables
         Dim tmp As Decimal
         For i_Line = 0 To UBound(results)
