@@ -24,9 +24,9 @@ Public Class Matrices
 
         ' Decimal rounding leaves remainders near 28 digits below the coefficients where an exact
         ' result would be 0, so a pivot 20 digits below the largest coefficient counts as 0.
-        Dim smallest As Decimal = 0
+        Dim nearZero As Decimal = 0
         For Each tmp In inputV
-            smallest = Math.Max(smallest, Math.Abs(tmp) * 0.00000000000000000001D)
+            nearZero = Math.Max(nearZero, Math.Abs(tmp) * 0.00000000000000000001D)
         Next
 
         For k = 0 To n
@@ -35,7 +35,7 @@ Public Class Matrices
             For i = k + 1 To n
                 If Math.Abs(a(i, k)) > Math.Abs(a(pivot, k)) Then pivot = i
             Next
-            If Math.Abs(a(pivot, k)) <= smallest Then
+            If Math.Abs(a(pivot, k)) <= nearZero Then
                 Throw New Exception("The system has no single solution")
             End If
             If pivot <> k Then

@@ -45,9 +45,9 @@ Public Class FormTests
     End Sub
 
     ''' <summary>
-    ''' Clicks button and answers the file dialog it opens. Under Mono the dialog is a managed Form: a tick
-    ''' fills its File name box (the editable one) with path and clicks confirm, or OK on the overwrite prompt. The
-    ''' click is posted, so the next tick runs inside a prompt that it opens.
+    ''' Clicks button and answers the file dialog it opens. Under Mono the dialog is a managed Form:
+    ''' a tick fills its File name box (the editable one) with path and clicks confirm, or OK on the
+    ''' overwrite prompt. The click is posted, so the next tick runs inside a prompt that it opens.
     ''' </summary>
     Private Shared Sub AnswerFileDialog(button As Button, path As String, confirm As String)
         Using t As New Timer With {.Interval = 100}
