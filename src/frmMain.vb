@@ -194,7 +194,8 @@ Public Class frmMain
                         varValue = varValue & c
                     End If
 
-                ' Both . and , become the decimal separator of the current culture.
+                ' Both . and , become the decimal separator of the current culture, also before the
+                ' first digit, so ".5" is 0.5.
                 Case ".", ","
 
                     If inVar Then
@@ -205,9 +206,7 @@ Public Class frmMain
                         Throw New Exception("The equal sign cannot be preceded by a plus or a minus sign")
                     End If
 
-                    If inVal Then
-                        varValue = varValue & DS
-                    End If
+                    varValue = varValue & DS
 
                 Case "+", "-"
 

@@ -11,11 +11,13 @@ Public Class FormTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub SolvesTypedLinesWithDecimals()
+    <Theory>
+    <InlineData("0.5")>
+    <InlineData(".5")>
+    Public Sub SolvesTypedLinesWithDecimals(half As String)
         Using f As New frmMain
             f.Show()
-            f.inpEquation.Text = "A+B+C=6;" & vbLf & "A-B=0.5;" & vbLf & "2C=3;"
+            f.inpEquation.Text = "A+B+C=6;" & vbLf & "A-B=" & half & ";" & vbLf & "2C=3;"
             f.cmdValidate.PerformClick()
             Assert.Equal("C = 1.5" & vbCrLf & "A = 2.5" & vbCrLf & "B = 2", f.inpResult.Text)
         End Using
