@@ -133,7 +133,6 @@ Public Class frmMain
         s = s.ToUpper.Trim
 
         Dim inVar As Boolean = False
-        Dim inVal As Boolean = False
         Dim haveSign As Boolean = False
 
         Dim rightSide As Boolean = False
@@ -190,7 +189,6 @@ Public Class frmMain
                     If inVar Then
                         varName = varName & c
                     Else
-                        inVal = True
                         varValue = varValue & c
                     End If
 
@@ -218,7 +216,6 @@ Public Class frmMain
                         haveSign = True
                     End If
                     inVar = False
-                    inVal = False
 
                 Case ";"
                     If i = s.Length - 1 Then
@@ -254,7 +251,6 @@ Public Class frmMain
                     plusOrMinus = False
 
                     inVar = False
-                    inVal = False
 
                 Case Else
                     Throw New Exception("Illegal character: '" & c & "'")
