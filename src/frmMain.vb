@@ -315,8 +315,8 @@ Public Class frmMain
 
         Dim SReader As New IO.StreamReader(FileName)
         While Not SReader.EndOfStream
-            ' Lines are rejoined with vbNewLine, so files with LF-only endings still split on CR
-            ' when solved. A final newline in the file adds no blank line.
+            ' Lines are rejoined with vbNewLine, whatever line ends the file has. A final newline
+            ' in the file adds no blank line.
             result = result & IIf(result <> "", vbNewLine, "") & SReader.ReadLine
         End While
         SReader.Close()
