@@ -120,8 +120,8 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Parses one equation into a Variables object. Terms before = are passed with plusOrMinus
-    ''' True, and terms after it with False.
+    ''' Parses one equation into a Variables object. Terms before = are passed with
+    ''' processingLeftSide True, and terms after it with False.
     ''' </summary>
     Public Function testString(ByVal s As String) As Variables
         Dim DS As String = NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
@@ -140,7 +140,7 @@ Public Class frmMain
         Dim varName As String = ""
         Dim varValue As String = ""
         Dim hasPoint As Boolean = False
-        Dim plusOrMinus As Boolean = True
+        Dim processingLeftSide As Boolean = True
 
         Dim definedValue As Variables = New Variables
         definedValue.init()
@@ -209,7 +209,7 @@ Public Class frmMain
                 Case "+", "-"
 
                     If i > 0 Then
-                        definedValue.addVariable(varName, varValue, plusOrMinus)
+                        definedValue.addVariable(varName, varValue, processingLeftSide)
                         varName = ""
                         ' The sign starts the next coefficient, so "-3A" passes value "-3".
                         varValue = c
@@ -225,7 +225,7 @@ Public Class frmMain
                         If varValue = "" Then
                             varValue = "1"
                         End If
-                        definedValue.addVariable(varName, varValue, plusOrMinus)
+                        definedValue.addVariable(varName, varValue, processingLeftSide)
                         varName = ""
                         varValue = ""
                     Else
@@ -242,13 +242,13 @@ Public Class frmMain
                         Throw New Exception("The equal sign cannot be the first character of an equation")
                     End If
 
-                    definedValue.addVariable(varName, varValue, plusOrMinus)
+                    definedValue.addVariable(varName, varValue, processingLeftSide)
 
                     varName = ""
                     varValue = ""
 
                     ' Everything after this will be added to the other side of the equation
-                    plusOrMinus = False
+                    processingLeftSide = False
 
                     inVar = False
 
