@@ -113,7 +113,7 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ReDim varNames(0)
         ReDim results(0)
         varCounter = 0
