@@ -13,7 +13,6 @@ Public Class Variables
     End Function
 
     Public Function getValue(ByVal varName As String) As Double
-        Dim loc As Integer = -1
         For i As Integer = 0 To UBound(names)
             If names(i) = varName Then
                 Return values(i)
@@ -28,7 +27,6 @@ Public Class Variables
 
 
         Dim loc As Integer = -1
-        Dim a As Integer
         If name = "" And value = "" Then
             Return
         End If
@@ -72,7 +70,6 @@ Public Class Variables
         If loc > -1 Then
             values(loc) = values(loc) + temp
         Else
-            Dim vals As Integer = UBound(names)
             ' arraySize is the count, so each new name grows both arrays by one slot.
             ReDim Preserve names(arraySize)
             ReDim Preserve values(arraySize)
@@ -82,7 +79,6 @@ Public Class Variables
             arraySize = arraySize + 1
 
         End If
-        a = 50
     End Sub
 
 

@@ -63,8 +63,6 @@ Public Class frmMain
             Debug.Print("Var name " & itmp & " = '" & varNames(itmp) & "'")
         Next
 
-        Dim i_cols As Integer
-
         ' Rows are the equations. Columns stop one short of the last entry of varNames.
         Dim inputV(UBound(results), UBound(varNames) - 1) As Decimal
         Dim outputV(UBound(results)) As Decimal
@@ -81,7 +79,6 @@ Public Class frmMain
                 Debug.Print("inputV[" & i + 1 & "][" & j + 1 & "] = " & inputV(i, j))
             Next
         Next
-        i_cols = 20
 
         Dim i_Line As Integer
         Dim val As Decimal
@@ -135,11 +132,8 @@ Public Class frmMain
         Dim inVar As Boolean = False
         Dim haveSign As Boolean = False
 
-        Dim rightSide As Boolean = False
-
         Dim varName As String = ""
         Dim varValue As String = ""
-        Dim hasPoint As Boolean = False
         Dim processingLeftSide As Boolean = True
 
         Dim definedValue As Variables = New Variables
@@ -268,12 +262,10 @@ Public Class frmMain
         results(resultCounter) = definedValue
         resultCounter = resultCounter + 1
 
-        Dim i As Integer = 0
         Dim name As String
 
         For Each name In definedValue.getNames
             addVarName(name)
-            i = i + 1
         Next
 
     End Sub
