@@ -83,12 +83,10 @@ Public Class frmMain
         Dim i_Line As Integer
         Dim val As Decimal
         Dim var As Variables
-        Dim tmp As Decimal
         For i_Line = 0 To UBound(results)
             var = results(i_Line)
             val = var.getValue("_INTVALUE")
-            tmp = val
-            outputV(i_Line) = tmp
+            outputV(i_Line) = val
             Debug.Print("outputV[" & i_Line + 1 & "] = " & outputV(i_Line))
         Next
 
@@ -105,8 +103,6 @@ Public Class frmMain
             Next
         Catch ex As Exception
             inpResult.Text = "Error: this system could not be solved"
-        Finally
-
         End Try
     End Sub
 
