@@ -44,7 +44,7 @@ Public Class Variables
             name = "_INTVALUE"
         End If
         If Mid(value, 1, 1) = "+" Then
-            value = Mid(value, 1)
+            value = Mid(value, 2)
         End If
         Dim temp As Double
         If Double.TryParse(value, temp) = False Then
